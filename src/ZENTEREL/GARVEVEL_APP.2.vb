@@ -324,9 +324,9 @@ Partial Public Class GARVEVEL_APP
         ThreadPassBuffer.Start()
         ThreadPortDataReceived.Start()
 
-        ' The file name differs only in case from the one opened in Load. Windows file names
-        ' ignore case, so this is the same file.
-        infoReader = My.Computer.FileSystem.GetFileInfo(Directory.GetCurrentDirectory & "\temp.log")
+        ' The same file name as the one opened in Load, case included, since file names may be
+        ' case-sensitive.
+        infoReader = My.Computer.FileSystem.GetFileInfo(Directory.GetCurrentDirectory & "\TEMP.LOG")
         ' Bytes are converted to megabytes with 2 decimals. For example, 6,291,456 / 1,048,576 =
         ' 6.00, which is over 5 and triggers the prompt.
         megabytes = Math.Round(infoReader.Length / (1024 * 1024), 2)
@@ -337,7 +337,7 @@ Partial Public Class GARVEVEL_APP
                 ' The writer opened in Load holds this file, so it is closed before the file is
                 ' reopened with False. Reopening with False overwrites the file.
                 sw.Close()
-                sw = My.Computer.FileSystem.OpenTextFileWriter(Directory.GetCurrentDirectory & "\temp.log", False)
+                sw = My.Computer.FileSystem.OpenTextFileWriter(Directory.GetCurrentDirectory & "\TEMP.LOG", False)
                 sw.WriteLine("'" & Format(Now, "General Date") & vbNewLine)
             Catch ex As Exception
                 MsgBox("THE TEMP.LOG FILE CAN NOT BE OPENED." + vbNewLine + ex.Message, , "TEMP.LOG")

@@ -16,12 +16,6 @@ Partial Public Class GARVEVEL_APP
     Inherits System.Windows.Forms.Form
 
     'INTERNAL VARIABLES---------------------------------------------
-    Const VendorID1 As Integer = 6017
-    ''' <summary>
-    ''' The same vendor and product pair is passed on every write, so all commands go to one device
-    ''' model.
-    ''' </summary>
-    Const ProductID1 As Integer = 2012
 
     ''' <summary>
     ''' Hides the progress bar but leaves its Minimum, Maximum and Value as they were. Each

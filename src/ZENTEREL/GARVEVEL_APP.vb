@@ -9,12 +9,6 @@ Namespace ZENTEREL
 Partial Public Class GARVEVEL_APP
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' VendorID1 and ProductID1 are compile-time constants, so a device reporting another ID pair
-    ''' needs a rebuild.
-    ''' </summary>
-    Const VendorID1 As Integer = &H1781
-    Const ProductID1 As Integer = &H7DC
     Dim pHandle1 As Integer
     Dim objMutex As System.Threading.Mutex
 
