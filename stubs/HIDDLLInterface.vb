@@ -23,11 +23,8 @@ Namespace ZENTEREL
 
         ''' <summary>Starts watching the device; the form hears of it by its notifications.</summary>
         Public Function ConnectToHID(ByVal form As Form) As Boolean
+            DisconnectFromHID()
             host = form
-            plugged = False
-            seenPlugged = False
-            readNotify = False
-            replies.Clear()
             Dim folder = Environment.GetEnvironmentVariable("ZENTEREL_DEVICE")
             If String.IsNullOrEmpty(folder) Then Return True
             If device Is Nothing OrElse device.Folder <> folder Then device = New SimulatedRecorder(folder)
@@ -40,6 +37,7 @@ Namespace ZENTEREL
             watch = Nothing
             host = Nothing
             plugged = False
+            seenPlugged = False
             readNotify = False
             replies.Clear()
             Return True
@@ -47,6 +45,7 @@ Namespace ZENTEREL
 
         ''' <summary>Runs on a timer thread: posts a plug or an unplug when the folder comes or goes.</summary>
         Private Sub Look(form As Object)
+            If form IsNot host Then Return
             Dim now = Directory.Exists(device.Folder)
             If now = seenPlugged Then Return
             seenPlugged = now

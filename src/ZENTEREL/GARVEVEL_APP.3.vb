@@ -98,7 +98,7 @@ Partial Public Class GARVEVEL_APP
     ''' <summary>
     ''' Shows or hides the ACCX line by color alone.
     ''' </summary>
-    Private Sub CheckBoxX_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBoxX_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxX.CheckedChanged
         If CheckBoxX.Checked Then
             Try
 
@@ -113,7 +113,7 @@ Partial Public Class GARVEVEL_APP
         End If
     End Sub
 
-    Private Sub CheckBoxY_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBoxY_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxY.CheckedChanged
         If CheckBoxY.Checked Then
             Try
                 Chart_ACC.Series.Item("ACCY").Color = Drawing.Color.OrangeRed
@@ -125,7 +125,7 @@ Partial Public Class GARVEVEL_APP
         End If
     End Sub
 
-    Private Sub CheckBoxZ_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBoxZ_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxZ.CheckedChanged
         If CheckBoxZ.Checked Then
             Try
                 Chart_ACC.Series.Item("ACCZ").Color = Drawing.Color.RoyalBlue
@@ -137,7 +137,7 @@ Partial Public Class GARVEVEL_APP
         End If
     End Sub
 
-    Private Sub CheckBox3D_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox3D_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox3D.CheckedChanged
         If CheckBox3D.Checked Then
             Try
                 Chart_ACC.Series.Item("ACC_3D").Color = Drawing.Color.Yellow
@@ -152,7 +152,7 @@ Partial Public Class GARVEVEL_APP
     ''' <summary>
     ''' Shows or hides the ALT_PRE line together with its G max, V max and Burn Out markers.
     ''' </summary>
-    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
         If CheckBox1.Checked Then
             Try
 
@@ -215,7 +215,7 @@ Partial Public Class GARVEVEL_APP
     ''' <summary>
     ''' Same as the ALT_PRE handler, applied to the ALT_ACC series.
     ''' </summary>
-    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox2.CheckedChanged
         If CheckBox2.Checked Then
             Try
                 Chart_ALT.Series.Item("ALT_ACC").Color = Drawing.Color.Red
@@ -270,7 +270,7 @@ Partial Public Class GARVEVEL_APP
     ''' <summary>
     ''' Same as the ALT_PRE handler, applied to the ALT_AVG series.
     ''' </summary>
-    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox3.CheckedChanged
         If CheckBox3.Checked Then
             Try
                 Chart_ALT.Series.Item("ALT_AVG").Color = Drawing.Color.Green

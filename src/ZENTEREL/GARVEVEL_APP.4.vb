@@ -320,10 +320,10 @@ Partial Public Class GARVEVEL_APP
         ' The name only goes down to the second, so two captures in the same second share one file
         ' name. The fields are not zero-padded, so names do not sort in time order. The
         ' SCREENSHOTS folder under the current directory must already exist for Save to work.
-        _Bitmap.Save(System.IO.Directory.GetCurrentDirectory + "\SCREENSHOTS\" + "ZENTEREL_" + CStr(Date.Now.Year) + "-" + CStr(Date.Now.Month) + "-" + CStr(Date.Now.Day) + "_" +
-                    CStr(Date.Now.Hour) + "-" + CStr(Date.Now.Minute) + "-" + CStr(Date.Now.Second) + ".jpg", jgpEncoder, myEncoderParameters)
+        _Bitmap.Save(System.IO.Path.Combine(System.IO.Directory.GetCurrentDirectory, "SCREENSHOTS", "ZENTEREL_" + CStr(Date.Now.Year) + "-" + CStr(Date.Now.Month) + "-" + CStr(Date.Now.Day) + "_" +
+                    CStr(Date.Now.Hour) + "-" + CStr(Date.Now.Minute) + "-" + CStr(Date.Now.Second) + ".jpg"), jgpEncoder, myEncoderParameters)
         ' UPDATE AND OPEN FOLDER
-        Process.Start("explorer.exe", System.IO.Directory.GetCurrentDirectory + "\SCREENSHOTS")
+        Process.Start("explorer.exe", System.IO.Path.Combine(System.IO.Directory.GetCurrentDirectory, "SCREENSHOTS"))
     End Sub
 
     Private Sub Button_Apply_Click(sender As Object, e As EventArgs) Handles Button_Apply.Click

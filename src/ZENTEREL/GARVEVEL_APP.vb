@@ -168,10 +168,10 @@ Partial Public Class GARVEVEL_APP
     Dim basicaltitudebit As Integer
 
     ''' <summary>
-    ''' UInt16 holds 0 to 65535; with VB's default overflow checks, assigning a negative or larger
-    ''' value throws OverflowException rather than wrapping.
+    ''' Int16 holds -32768 to 32767, the signed 16-bit calibration values that the recorder stores
+    ''' and reads back.
     ''' </summary>
-    Dim stemp As UInt16
+    Dim stemp As Int16
 
     Dim accx As Double
     Dim accy As Double
