@@ -278,6 +278,8 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Implements ISupportInitialize
 
         Private zoomed As Boolean
+        ''' <summary>The labels drawn so far, used again: a font left to the finalizer can crash libgdiplus.</summary>
+        Private ReadOnly labels As New List(Of TextObj)
 
         Public Sub New()
             ChartAreas = New NamedCollection(Of ChartArea)(Me)
@@ -339,10 +341,16 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 curve.IsVisible = curve.Color.A > 0
                 curve.Label.IsVisible = curve.IsVisible AndAlso line.Legend <> ""
                 For Each point In line.Points.Where(Function(p) p.Label <> "")
-                    Dim label As New TextObj(point.Label, point.XValue, point.YValue, CoordType.AxisXYScale, AlignH.Left, AlignV.Bottom)
+                    If pane.GraphObjList.Count = labels.Count Then
+                        labels.Add(New TextObj("", 0, 0, CoordType.AxisXYScale, AlignH.Left, AlignV.Bottom))
+                        labels.Last().FontSpec.Border.IsVisible = False
+                        labels.Last().FontSpec.Fill.IsVisible = False
+                    End If
+                    Dim label = labels(pane.GraphObjList.Count)
+                    label.Text = point.Label
+                    label.Location.X = point.XValue
+                    label.Location.Y = point.YValue
                     label.FontSpec.FontColor = point.LabelForeColor
-                    label.FontSpec.Border.IsVisible = False
-                    label.FontSpec.Fill.IsVisible = False
                     pane.GraphObjList.Add(label)
                     If point.Color.A > 0 Then
                         Dim mark = pane.AddCurve("", New Double() {point.XValue}, New Double() {point.YValue}, point.Color, SymbolType.Circle)
