@@ -292,6 +292,12 @@ Public Class RecorderTests
                 Assert.Equal(500, form.Chart_ALT.ChartAreas("ALT").AxisY.Maximum)
                 Assert.Equal(-10, form.Chart_ALT.ChartAreas("ALT").AxisY.Minimum)
                 Assert.Equal(191, form.Chart_ALT.Series("ALT_PRE").Points.Count)
+                form.TabControl1.SelectedIndex = 2
+                form.TextBox_Ymin.Text = "0"
+                form.TextBox_Ymax.Text = "50"
+                form.Button_PLOT.PerformClick()
+                Assert.Equal({0.0, 50.0}, {form.Chart_VEL.ChartAreas("VEL").AxisY.Minimum, form.Chart_VEL.ChartAreas("VEL").AxisY.Maximum})
+                Assert.True(Double.IsNaN(form.Chart_PRE.ChartAreas("PRE").AxisY.Maximum))
                 form.TextBox_Ymin.Text = "600"
                 form.Button_PLOT.PerformClick()
                 Assert.Equal({"", ""}, {form.TextBox_Ymin.Text, form.TextBox_Ymax.Text})

@@ -103,9 +103,9 @@ Partial Public Class GARVEVEL_APP
         End If
 
 
-        ' The manual range applies only to the chart on the selected tab (indices 0, 2, 3, 4 and
-        ' 5). Every other chart goes back to automatic scaling, where NaN means the limit is
-        ' computed from the data. Tab 1 matches no chart, so all charts autoscale.
+        ' The manual range applies only to the chart on the selected tab (indices 0 to 4). Every
+        ' other chart goes back to automatic scaling, where NaN means the limit is computed from
+        ' the data. Tab 5 (THRUST) holds no chart, so all charts autoscale.
         If Ymin <> 0 Or Ymax <> 0 Then
             If TabControl1.SelectedIndex = 0 Then
                 Chart_ALT.ChartAreas("ALT").AxisY.Maximum = Ymax
@@ -119,7 +119,7 @@ Partial Public Class GARVEVEL_APP
 
             End If
 
-            If TabControl1.SelectedIndex = 2 Then
+            If TabControl1.SelectedIndex = 4 Then
                 Chart_PRE.ChartAreas("PRE").AxisY.Maximum = Ymax
                 Chart_PRE.ChartAreas("PRE").AxisY.Minimum = Ymin
             Else
@@ -130,7 +130,7 @@ Partial Public Class GARVEVEL_APP
                 Chart_PRE.ChartAreas("PRE").RecalculateAxesScale()
             End If
 
-            If TabControl1.SelectedIndex = 3 Then
+            If TabControl1.SelectedIndex = 2 Then
                 Chart_VEL.ChartAreas("VEL").AxisY.Maximum = Ymax
                 Chart_VEL.ChartAreas("VEL").AxisY.Minimum = Ymin
             Else
@@ -141,7 +141,7 @@ Partial Public Class GARVEVEL_APP
                 Chart_VEL.ChartAreas("VEL").RecalculateAxesScale()
             End If
 
-            If TabControl1.SelectedIndex = 4 Then
+            If TabControl1.SelectedIndex = 1 Then
                 Chart_ACC.ChartAreas("ACC").AxisY.Maximum = Ymax
                 Chart_ACC.ChartAreas("ACC").AxisY.Minimum = Ymin
             Else
@@ -153,7 +153,7 @@ Partial Public Class GARVEVEL_APP
             End If
 
 
-            If TabControl1.SelectedIndex = 5 Then
+            If TabControl1.SelectedIndex = 3 Then
                 Chart_TMP.ChartAreas("TMP").AxisY.Maximum = Ymax
                 Chart_TMP.ChartAreas("TMP").AxisY.Minimum = Ymin
             Else
