@@ -158,6 +158,14 @@ Public Class RecorderTests
                 Next
                 form.Button_Read_ACC.PerformClick()
                 Assert.Equal(values, boxes.Select(Function(box) box.Text))
+                ' a wrong value in any box sends nothing, so the recorder keeps all four
+                form.TextBox_0.Text = "5"
+                form.TextBox_90.Text = "x"
+                form.Button_Apply_ACC.PerformClick()
+                Assert.Equal("WRONG VALUE", form.Label_Status1.Text)
+                Assert.False(form.ProgressBar_Main.Visible)
+                form.Button_Read_ACC.PerformClick()
+                Assert.Equal(values, boxes.Select(Function(box) box.Text))
                 form.CheckBox_Y.Checked = False
                 form.Button_Read_ACC.PerformClick()
                 Assert.Equal("SELECT AXIS", form.Label_Status1.Text)
@@ -275,7 +283,7 @@ Public Class RecorderTests
                 Assert.Equal("ALmax=" & apogee.ToString("F1") & "m", form.Label_ALmax.Text)
                 Assert.InRange(CDbl(form.Label_Gmax.Text.Substring(5).TrimEnd("g"c)), 6, 8)
                 Assert.InRange(CDbl(form.Label_Tasc.Text.Substring(5).TrimEnd("s"c)), 9, 11)
-                Assert.Equal({"G max", "V max"}, altitude.Where(Function(point) point.Label <> "").Select(Function(point) point.Label).OrderBy(Function(label) label))
+                Assert.Equal({"Burn Out", "G max", "V max"}, altitude.Where(Function(point) point.Label <> "").Select(Function(point) point.Label).OrderBy(Function(label) label))
                 Assert.Equal("#1\nAltitude\n#VALX s\n#VALY{N1} m", altitude(0).ToolTip)
             End Sub)
     End Sub
@@ -312,6 +320,16 @@ Public Class RecorderTests
                 Next
                 form.TextBox_FilterSpeed.Text = "-2"
                 Assert.Equal("", form.TextBox_FilterSpeed.Text)
+                ' a wrong entry keeps each filter's last good value, not the one another box parsed
+                Dim filters = {form.TextBox_FilterFactor, form.TextBox_FilterSpeed, form.TextBox_FilterAcceleration}
+                For Each box In filters
+                    box.Text = "5"
+                Next
+                form.TextBox_Xmin.Text = "30"
+                For Each box In filters
+                    box.Text = "x"
+                Next
+                Assert.All({"FilterFactor", "SpeedFactor", "AccelerationFactor"}, Sub(name) Assert.Equal(5, GetType(GARVEVEL_APP).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form)))
             End Sub)
     End Sub
 
@@ -424,6 +442,15 @@ Public Class RecorderTests
                         Assert.Equal(6 * 1024 * 1024, lines(0).Length)
                     End If
                 Next
+                ' a log that cannot be opened is said once, and the window still closes
+                Dim locked = NewFolder()
+                Directory.CreateDirectory(Path.Combine(locked, "TEMP.LOG"))
+                Directory.SetCurrentDirectory(locked)
+                Answer("OK")
+                form = New GARVEVEL_APP()
+                form.Show()
+                Assert.Equal(0, Unanswered)
+                Assert.True(Closing(form))
             End Sub)
     End Sub
 End Class

@@ -74,6 +74,8 @@ Partial Public Class GARVEVEL_APP
                 sw.WriteLine("'" & Format(Now, "General Date"))
             Catch ex As Exception
                 MsgBox("THE temp.log FILE CAN NOT BE OPENED." + vbNewLine + ex.Message, , "TEMP.LOG")
+                ' The log then goes nowhere, so the writes and closes that follow still work.
+                sw = New IO.StreamWriter(IO.Stream.Null)
             End Try
             ' There are 23 text columns, CH0 to CH22. Columns.Add with only a name gives each
             ' column the String type.
@@ -327,6 +329,8 @@ Partial Public Class GARVEVEL_APP
         ' The same file name as the one opened in Load, case included, since file names may be
         ' case-sensitive.
         infoReader = My.Computer.FileSystem.GetFileInfo(Directory.GetCurrentDirectory & "\TEMP.LOG")
+        ' Load could not make the file when there is none, and there is nothing to measure.
+        If Not infoReader.Exists Then Exit Sub
         ' Bytes are converted to megabytes with 2 decimals. For example, 6,291,456 / 1,048,576 =
         ' 6.00, which is over 5 and triggers the prompt.
         megabytes = Math.Round(infoReader.Length / (1024 * 1024), 2)
@@ -341,6 +345,7 @@ Partial Public Class GARVEVEL_APP
                 sw.WriteLine("'" & Format(Now, "General Date") & vbNewLine)
             Catch ex As Exception
                 MsgBox("THE TEMP.LOG FILE CAN NOT BE OPENED." + vbNewLine + ex.Message, , "TEMP.LOG")
+                sw = New IO.StreamWriter(IO.Stream.Null)
             End Try
         End If
 
@@ -458,8 +463,9 @@ Partial Public Class GARVEVEL_APP
             tp.ToolTipTitle = "ONLY USE INTEGERS FROM 0 TO 100"
             tp.Show("Style is not an Integer value", TextBox_SetupTime, New Point(0, -80), 2500)
             ' Clearing the box raises TextChanged again. The empty text fails to parse and shows
-            ' the balloon a second time.
+            ' the balloon a second time. SetupTime keeps its last good value.
             TextBox_SetupTime.Text = ""
+            Exit Sub
         End Try
 
         ' Both limits are inclusive: 0 and 100 are accepted.
@@ -488,6 +494,7 @@ Partial Public Class GARVEVEL_APP
             tp.ToolTipTitle = "ONLY USE POSITIVE INTEGERS"
             tp.Show("Style is not an Integer value", TextBox_Xmin, New Point(0, -80), 2500)
             TextBox_Xmin.Text = ""
+            Exit Sub
         End Try
 
         ' Zero is accepted even though the message says positive.
@@ -516,6 +523,7 @@ Partial Public Class GARVEVEL_APP
             tp.ToolTipTitle = "ONLY USE POSITIVE INTEGERS"
             tp.Show("Style is not an Integer value", TextBox_Xmax, New Point(0, -80), 2500)
             TextBox_Xmax.Text = ""
+            Exit Sub
         End Try
 
         If i >= 0 Then

@@ -24,7 +24,10 @@ Partial Public Class GARVEVEL_APP
             tp.ToolTipTitle = "ONLY USE INTEGERS FROM 1 TO 40"
             tp.Show("Style is not an Integer value", TextBox_FilterFactor, New Drawing.Point(0, -80), 2500)
             ' Clearing the box raises TextChanged again, and the empty text then fails the parse.
+            ' i still holds an earlier parse, so the handler ends here and FilterFactor keeps its
+            ' last good value.
             TextBox_FilterFactor.Text = ""
+            Exit Sub
         End Try
         ' Both limits are inclusive: 1 and 40 are accepted, and 0 or 41 is rejected.
         If i >= 1 And i <= 40 Then
@@ -53,6 +56,7 @@ Partial Public Class GARVEVEL_APP
             tp.ToolTipTitle = "ONLY USE INTEGERS >= 0"
             tp.Show("Style is not an Integer value", TextBox_FilterSpeed, New Drawing.Point(0, -80), 2500)
             TextBox_FilterSpeed.Text = ""
+            Exit Sub
         End Try
         ' A negative entry such as "(5)", which parses to -5, is rejected here rather than in the
         ' Catch.
@@ -82,6 +86,7 @@ Partial Public Class GARVEVEL_APP
             tp.ToolTipTitle = "ONLY USE INTEGERS >= 0"
             tp.Show("Style is not an Integer value", TextBox_FilterAcceleration, New Drawing.Point(0, -80), 2500)
             TextBox_FilterAcceleration.Text = ""
+            Exit Sub
         End Try
         If i >= 0 Then
             AccelerationFactor = i

@@ -198,7 +198,12 @@ Partial Public Class GARVEVEL_APP
     'RESET ALL BUTTONS
     Private Sub Button_ResetAll_Click(sender As Object, e As EventArgs) Handles Button_ResetAll.Click
         ' The form is rebuilt in its designer state. The WithEvents fields get the new controls,
-        ' so the Handles clauses follow them.
+        ' so the Handles clauses follow them. Clear only takes the old controls off the form, so
+        ' they and the old timers and tooltips are disposed first.
+        For Each old As Control In Me.Controls.Cast(Of Control)().ToArray()
+            old.Dispose()
+        Next
+        Me.components.Dispose()
         Me.Controls.Clear()
         Me.InitializeComponent()
         Me.Label_Status1.Text = ""
@@ -322,6 +327,9 @@ Partial Public Class GARVEVEL_APP
         ' SCREENSHOTS folder under the current directory must already exist for Save to work.
         _Bitmap.Save(System.IO.Path.Combine(System.IO.Directory.GetCurrentDirectory, "SCREENSHOTS", "ZENTEREL_" + CStr(Date.Now.Year) + "-" + CStr(Date.Now.Month) + "-" + CStr(Date.Now.Day) + "_" +
                     CStr(Date.Now.Hour) + "-" + CStr(Date.Now.Minute) + "-" + CStr(Date.Now.Second) + ".jpg"), jgpEncoder, myEncoderParameters)
+        screenGraphics.Dispose()
+        _Bitmap.Dispose()
+        myEncoderParameters.Dispose()
         ' UPDATE AND OPEN FOLDER
         Process.Start("explorer.exe", System.IO.Path.Combine(System.IO.Directory.GetCurrentDirectory, "SCREENSHOTS"))
     End Sub

@@ -322,14 +322,15 @@ Partial Public Class GARVEVEL_APP
         Next
         'ACCELERATION VECTOR
         For i = 0 To dt_flight.Rows.Count - 1 'ACCELERATION CALCULATOR
-            ' Column 18 is the magnitude of the filtered acceleration vector, √(x²+y²+z²), in g.
-            ' Example: (0, 0, 1) gives 1.
+            ' Column 18 is the magnitude of the filtered acceleration vector, √(x²+y²+z²), in g,
+            ' negative when x+y+z is negative, as while drag slows the rocket after burnout.
+            ' Example: (0, 0, 1) gives 1 and (0, 0, -0.8) gives -0.8.
             tempf = ((dt_flight.Rows(i).Item(15)) ^ 2 + (dt_flight.Rows(i).Item(16)) ^ 2 + (dt_flight.Rows(i).Item(17)) ^ 2) ^ 0.5
             If Double.Parse(dt_flight.Rows(i).Item(15)) + Double.Parse(dt_flight.Rows(i).Item(16)) + Double.Parse(dt_flight.Rows(i).Item(17)) >= 0 Then
                 dt_flight.Rows(i).Item(18) = tempf
 
             Else
-                dt_flight.Rows(i).Item(18) = tempf
+                dt_flight.Rows(i).Item(18) = -tempf
             End If
         Next
         'SPEED CALCULATION
@@ -358,10 +359,10 @@ Partial Public Class GARVEVEL_APP
 
         Next
 
-        ' The last two rows copy the flag from row Count−3. These two lines need at least three
-        ' rows.
-        dt_flight.Rows(dt_flight.Rows.Count - 2).Item(20) = dt_flight.Rows(dt_flight.Rows.Count - 3).Item(20)
-        dt_flight.Rows(dt_flight.Rows.Count - 1).Item(20) = dt_flight.Rows(dt_flight.Rows.Count - 3).Item(20)
+        ' The last two rows copy the flag from row Count−3. A flight of one or two rows copies
+        ' row 0's 0 instead.
+        dt_flight.Rows(Math.Max(dt_flight.Rows.Count - 2, 0)).Item(20) = dt_flight.Rows(Math.Max(dt_flight.Rows.Count - 3, 0)).Item(20)
+        dt_flight.Rows(dt_flight.Rows.Count - 1).Item(20) = dt_flight.Rows(Math.Max(dt_flight.Rows.Count - 3, 0)).Item(20)
 
 
         dt_flight.Rows(0).Item(21) = 0
@@ -546,6 +547,7 @@ Partial Public Class GARVEVEL_APP
                     MsgErr_SMOO.Show("Style is not an Integer value", TextBox_Xmin, New Point(0, -80), 2500)
                     TextBox_Xmin.Text = ""
                     Xmin = 0
+                    ClearStatus()
                     Exit Sub
                 End If
             Catch ex As Exception
@@ -557,6 +559,7 @@ Partial Public Class GARVEVEL_APP
                 MsgErr_SMOO.Show("Style is not an Integer value", TextBox_Xmin, New Point(0, -80), 2500)
                 TextBox_Xmin.Text = ""
                 Xmin = 0
+                ClearStatus()
                 Exit Sub
             End Try
         End If
@@ -575,6 +578,7 @@ Partial Public Class GARVEVEL_APP
                     MsgErr_SMOO.Show("Style is not an Integer value", TextBox_Xmax, New Point(0, -80), 2500)
                     TextBox_Xmax.Text = ""
                     Xmax = 0
+                    ClearStatus()
                     Exit Sub
                 End If
             Catch ex As Exception
@@ -586,6 +590,7 @@ Partial Public Class GARVEVEL_APP
                 MsgErr_SMOO.Show("Style is not an Integer value", TextBox_Xmax, New Point(0, -80), 2500)
                 TextBox_Xmax.Text = ""
                 Xmax = 0
+                ClearStatus()
                 Exit Sub
             End Try
         Else
@@ -613,6 +618,7 @@ Partial Public Class GARVEVEL_APP
                 TextBox_Xmax.Text = ""
                 Xmax = 0
                 Xmin = 0
+                ClearStatus()
                 Exit Sub
             End If
 
@@ -639,6 +645,7 @@ Partial Public Class GARVEVEL_APP
             TextBox_Xmax.Text = ""
             Xmax = 0
             Xmin = 0
+            ClearStatus()
             Exit Sub
         End If
 

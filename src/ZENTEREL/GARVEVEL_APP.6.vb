@@ -121,6 +121,7 @@ Partial Public Class GARVEVEL_APP
         ProgressBar_Main.Visible = True
         If Button_USB.BackColor = Color.Brown Then
             Label_Status1.Text = "USB IS NOT CONNECTED"
+            ProgressBar_Main.Visible = False
             RadioButton_Main.Checked = True
             Return
         End If
@@ -190,9 +191,9 @@ Partial Public Class GARVEVEL_APP
         OpenFileDialog1.InitialDirectory = Directory.GetCurrentDirectory & "\DATA FILES"
         OpenFileDialog1.Filter = "TXT Files (*.txt*)|*.txt"
         Button_PLOT.Enabled = False
+        Dim txtFile As StreamReader = Nothing
         Try
             If OpenFileDialog1.ShowDialog = DialogResult.OK Then
-                Dim txtFile As StreamReader
                 txtFile = New StreamReader(OpenFileDialog1.FileName)
                 ' The line count only sizes the progress bar. ProgressBarIncrease stops at
                 ' Maximum, so extra calls do no harm.
@@ -237,7 +238,7 @@ Partial Public Class GARVEVEL_APP
                         tempstr(r - 1) = CH_RAW(0) & ";" & CH_RAW(1) & ";" & CH_RAW(2) & ";" & CH_RAW(3) & ";" & altitude.ToString & ";" & CH_RAW(4) & ";" & CH_RAW(5) & ";" & CH_RAW(6) & ";" & vbCrLf
                         r = r + 1
                     End If
-                Loop Until line = "'===END OF RECORD==="
+                Loop Until line = "'===END OF RECORD===" Or txtFile.EndOfStream
                 OpenString = String.Join("", tempstr)
 
                 Label_Status1.Text = "END READ FILE"
@@ -255,6 +256,8 @@ Partial Public Class GARVEVEL_APP
 
         Catch ex As Exception
             MsgBox("CAN NOT OPEN THE FILE." & vbCrLf & ex.Message,, "ERROR")
+        Finally
+            If txtFile IsNot Nothing Then txtFile.Close()
         End Try
         Button_PLOT.Enabled = True
     End Sub
@@ -269,6 +272,7 @@ Partial Public Class GARVEVEL_APP
         If Double.Parse(CH_RAW(3)) = 0 Or Integer.Parse(CH_RAW(2)) = 0 Then
             pressure = 0
             temperature = 0
+            altitude = 0
         Else
             'ALTITUDE
             c2 = 0.1902632 '1/5.255
@@ -472,6 +476,7 @@ Partial Public Class GARVEVEL_APP
             BufferOut(1) = Convert.ToByte(254) '0xFE READ A RECORD
             sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
             HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
+            WaitForDataShort()
             memorydump = memorydump & usbinbuffer & vbCrLf & "'===END OF RECORD==="
             memory_dl_active = 0
             Button_ReadStop.Enabled = False

@@ -32,6 +32,12 @@ Partial Public Class GARVEVEL_APP
             Label_Status1.Text = "SELECT AXIS"
             Exit Sub
         End If
+        ' All four values are checked before the first byte goes out, so a wrong one leaves the
+        ' recorder as it was.
+        If Not (Short.TryParse(TextBox_0.Text, stemp) AndAlso Short.TryParse(TextBox_90.Text, stemp) AndAlso Short.TryParse(TextBox_180.Text, stemp) AndAlso Short.TryParse(TextBox_270.Text, stemp)) Then
+            Label_Status1.Text = "WRONG VALUE"
+            Exit Sub
+        End If
         ' There are eight successful data bytes, each followed by ProgressBarIncrease. The bar
         ' starts at 1 and is forced to 9 at the end.
         ProgressBar_Main.Minimum = 0
