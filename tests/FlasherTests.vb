@@ -24,11 +24,12 @@ Public Class FlasherTests
         Return form
     End Function
 
-    ''' <summary>An Intel HEX file of 16-byte data records from address 0 (byte n holds n mod 251) and its end record.</summary>
-    Private Function HexFile(records As Integer) As String
+    ''' <summary>An Intel HEX file of 16-byte data records from address 0 (byte n holds n mod 251), the last holding last bytes, and its end record.</summary>
+    Private Function HexFile(records As Integer, Optional last As Integer = 16) As String
         Dim lines As New List(Of String)
         For record = 0 To records - 1
-            Dim bytes = {16, record * 16 \ 256, record * 16 Mod 256, 0}.Concat(Enumerable.Range(record * 16, 16).Select(Function(n) n Mod 251)).ToArray()
+            Dim length = If(record = records - 1, last, 16)
+            Dim bytes = {length, record * 16 \ 256, record * 16 Mod 256, 0}.Concat(Enumerable.Range(record * 16, length).Select(Function(n) n Mod 251)).ToArray()
             lines.Add(":" & String.Concat(bytes.Select(Function(b) b.ToString("X2"))) & ((256 - bytes.Sum() Mod 256) Mod 256).ToString("X2"))
         Next
         lines.Add(":00000001FF")
@@ -45,8 +46,8 @@ Public Class FlasherTests
     End Sub
 
     ''' <summary>The block that starts at record first: its address, then 64 bytes (255 past the file's end).</summary>
-    Private Function Block(first As Integer, records As Integer) As Integer()
-        Return {first * 16 \ 256, first * 16 Mod 256}.Concat(Enumerable.Range(first * 16, 64).Select(Function(n) If(n < records * 16, n Mod 251, 255))).ToArray()
+    Private Function Block(first As Integer, records As Integer, Optional last As Integer = 16) As Integer()
+        Return {first * 16 \ 256, first * 16 Mod 256}.Concat(Enumerable.Range(first * 16, 64).Select(Function(n) If(n < (records - 1) * 16 + last, n Mod 251, 255))).ToArray()
     End Function
 
     <Fact>
@@ -97,6 +98,9 @@ Public Class FlasherTests
                 Assert.True(form.Button_Flash.Enabled)
                 Dim shown = form.TextBox_Data.Lines.Where(Function(line) line <> "").ToArray()
                 Assert.Equal({Block(0, 5), Block(4, 5)}.Select(Function(b) "00,00," & String.Concat(b.Select(Function(n) n.ToString("X2") & ","))), shown)
+                ' a last record of 4 bytes brings only its data, not its checksum
+                OpenHex(HexFile(2, last:=4))
+                Assert.Equal("00,00," & String.Concat(Block(0, 2, last:=4).Select(Function(n) n.ToString("X2") & ",")), form.TextBox_Data.Lines(0))
             End Sub)
     End Sub
 
@@ -104,10 +108,14 @@ Public Class FlasherTests
     Public Sub File_RefusesAnEmptyOrUnreadableFile()
         Run(Sub()
                 Start()
+                ' each after a good file, whose blocks are then not flashed under the new name
+                OpenHex(HexFile(5))
                 Dim empty = Path.Combine(NewFolder(), "empty.hex")
                 File.WriteAllText(empty, "")
                 OpenHex(empty, "OK")
                 Assert.Equal(Ready, form.Label_Status1.Text)
+                Assert.False(form.Button_Flash.Enabled)
+                OpenHex(HexFile(5))
                 Dim broken = Path.Combine(NewFolder(), "broken.hex")
                 File.WriteAllText(broken, ":10000")
                 OpenHex(broken, "OK")

@@ -393,8 +393,8 @@ Public Class GARVEVEL_APP
     Public Sub OnRead(ByVal pHandle1 As Integer)
         If hidRead(pHandle1, BufferIn(0)) Then
             PassBuffer()
+            PortDataReceived()
         End If
-        PortDataReceived()
     End Sub
 
     Public Sub PassBuffer()
@@ -484,17 +484,20 @@ Public Class GARVEVEL_APP
         OpenFileDialog1.InitialDirectory = Directory.GetCurrentDirectory()
         OpenFileDialog1.Filter = "HEX Files (*.hex*)|*.hex"
 
+        Dim sr As StreamReader = Nothing
         Try
             If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 'file selected
                 TextBox_File.Text = OpenFileDialog1.FileName 'asigne file name
-                Dim sr As New StreamReader(OpenFileDialog1.FileName)
+                sr = New StreamReader(OpenFileDialog1.FileName)
                 ' The line count comes from a separate full read; an empty file stops here.
                 linecount = File.ReadAllLines(OpenFileDialog1.FileName).Length
 
 
                 If (linecount = 0) Then
                     sr.Close()
+                    ' The blocks of an earlier file are not flashed under this file's name.
+                    Button_Flash.Enabled = False
                     MsgBox("FILE IS EMPTY", vbOKOnly, "ERROR")
                     Label_Status1.Text = "SELECT FILE TO FLASH"
                     Exit Sub
@@ -576,12 +579,11 @@ Public Class GARVEVEL_APP
 
                         If (c < 68) Then
 
-                            ' Exactly 16 bytes are copied, from columns 4 to 19. The byte count in
-                            ' column 0 is not read, so each data record is expected to hold 16
-                            ' data bytes; a shorter record brings its checksum and the "FF"
-                            ' padding along.
+                            ' Each record takes 16 columns of the block, from its columns 4 to 19.
+                            ' Only as many bytes as its byte count in column 0 are copied, so a
+                            ' shorter record leaves 255 behind its data instead of its checksum.
                             For z = 4 To 19
-                                send_array.Rows(send_array.Rows.Count - 1)(c) = Int32.Parse(strings.Rows(i)(z), Globalization.NumberStyles.HexNumber)
+                                If z < 4 + Int32.Parse(strings.Rows(i)(0), Globalization.NumberStyles.HexNumber) Then send_array.Rows(send_array.Rows.Count - 1)(c) = Int32.Parse(strings.Rows(i)(z), Globalization.NumberStyles.HexNumber)
                                 c = c + 1
                             Next
 
@@ -615,6 +617,9 @@ Public Class GARVEVEL_APP
 
         Catch ex As Exception
 
+            If sr IsNot Nothing Then sr.Close()
+            ' The block table may hold an earlier file or part of this one.
+            Button_Flash.Enabled = False
             MsgBox("CAN NOT OPEN THE FILE." + Chr(13) + Chr(10) + ex.Message, vbOKOnly, "ERROR")
 
         End Try
@@ -627,12 +632,13 @@ Public Class GARVEVEL_APP
 
     ''' <summary>
     ''' Returns when OnRead has flagged a new reply. It also returns early once the USB button turns
-    ''' brown, and then usbinbuffer still holds the previous reply.
+    ''' brown, and then usbinbuffer is emptied, so the previous reply is not taken for this one.
     ''' </summary>
     Public Sub WaitForData()
         While ((DataReceived = False))
             System.Windows.Forms.Application.DoEvents() 'wait for the response to be received
             If Button_USB.BackColor = Color.Brown Then
+                usbinbuffer = ""
                 Exit Sub
             End If
         End While
