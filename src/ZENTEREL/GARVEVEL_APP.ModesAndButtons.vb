@@ -27,23 +27,23 @@ Partial Public Class GARVEVEL_APP
         ' The four angle boxes act as one choice, so checking 270 clears 0, 90 and 180 before
         ' anything is sent.
         If CheckBox_270.Checked Then
-            Me.CheckBox_0.Checked = 0
-            Me.CheckBox_90.Checked = 0
-            Me.CheckBox_180.Checked = 0
+            Me.CheckBox_0.Checked = False
+            Me.CheckBox_90.Checked = False
+            Me.CheckBox_180.Checked = False
             ' A Brown button colour is the sign that the link is down. The check goes back to Main
             ' so Settings cannot stay active.
             If Button_USB.BackColor = Color.Brown Then
                 Me.Label_Status1.Text = "USB IS NOT CONNECTED"
-                Me.RadioButton_Main.Checked = 1
+                Me.RadioButton_Main.Checked = True
                 Exit Sub
             End If
             If Button_VEGA9.BackColor = Color.Brown Then
                 Me.Label_Status1.Text = "ZENTEREL IS NOT CONNECTED"
-                Me.RadioButton_Main.Checked = 1
+                Me.RadioButton_Main.Checked = True
                 Exit Sub
             End If
             ' At least one axis must be chosen, or no select code can be sent.
-            If Me.CheckBox_X.Checked = 0 And Me.CheckBox_Y.Checked = 0 And Me.CheckBox_Z.Checked = 0 Then
+            If Me.CheckBox_X.Checked = False And Me.CheckBox_Y.Checked = False And Me.CheckBox_Z.Checked = False Then
                 Me.Label_Status1.Text = "SELECT AXIS"
                 Exit Sub
             End If
@@ -113,9 +113,9 @@ Partial Public Class GARVEVEL_APP
     ' RADIO BUTTON ON BOOT
     Private Sub RadioButton_Main_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_Main.CheckedChanged
         ' In Main mode both action buttons stay disabled until another mode is picked.
-        Me.Button_Apply.Enabled = 0
+        Me.Button_Apply.Enabled = False
         Me.Button_Apply.Text = "APPLY/START"
-        Me.Button_ReadStop.Enabled = 0
+        Me.Button_ReadStop.Enabled = False
         Me.Button_ReadStop.Text = "READ/STOP"
     End Sub
     ''' <summary>
@@ -123,67 +123,67 @@ Partial Public Class GARVEVEL_APP
     ''' Settings. The lines above it run in both cases.
     ''' </summary>
     Private Sub RadioButton_Settings_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_Settings.CheckedChanged
-        Me.Button_Apply.Enabled = 1
+        Me.Button_Apply.Enabled = True
         Me.Button_Apply.Text = "APPLY"
-        Me.Button_ReadStop.Enabled = 1
+        Me.Button_ReadStop.Enabled = True
         Me.Button_ReadStop.Text = "READ"
         If Me.RadioButton_Settings.Checked Then
-            Me.Button_Read_ACC.Enabled = 1
-            Me.Button_Apply_ACC.Enabled = 1
-            Me.CheckBox_0.Enabled = 1
-            Me.CheckBox_0.Checked = 0
-            Me.CheckBox_90.Enabled = 1
-            Me.CheckBox_90.Checked = 0
-            Me.CheckBox_180.Enabled = 1
-            Me.CheckBox_180.Checked = 0
-            Me.CheckBox_270.Enabled = 1
-            Me.CheckBox_270.Checked = 0
-            Me.CheckBox_X.Enabled = 1
+            Me.Button_Read_ACC.Enabled = True
+            Me.Button_Apply_ACC.Enabled = True
+            Me.CheckBox_0.Enabled = True
+            Me.CheckBox_0.Checked = False
+            Me.CheckBox_90.Enabled = True
+            Me.CheckBox_90.Checked = False
+            Me.CheckBox_180.Enabled = True
+            Me.CheckBox_180.Checked = False
+            Me.CheckBox_270.Enabled = True
+            Me.CheckBox_270.Checked = False
+            Me.CheckBox_X.Enabled = True
             ' X is preselected so a reading can start without first picking an axis.
-            Me.CheckBox_X.Checked = 1
-            Me.CheckBox_Y.Enabled = 1
-            Me.CheckBox_Z.Enabled = 1
+            Me.CheckBox_X.Checked = True
+            Me.CheckBox_Y.Enabled = True
+            Me.CheckBox_Z.Enabled = True
         Else
-            Me.Button_Read_ACC.Enabled = 0
-            Me.Button_Apply_ACC.Enabled = 0
-            Me.CheckBox_0.Enabled = 0
-            Me.CheckBox_90.Enabled = 0
-            Me.CheckBox_180.Enabled = 0
-            Me.CheckBox_270.Enabled = 0
-            Me.CheckBox_X.Enabled = 0
-            Me.CheckBox_Y.Enabled = 0
-            Me.CheckBox_Z.Enabled = 0
-            Me.CheckBox_0.Checked = 0
-            Me.CheckBox_90.Checked = 0
-            Me.CheckBox_180.Checked = 0
-            Me.CheckBox_270.Checked = 0
-            Me.CheckBox_X.Checked = 0
-            Me.CheckBox_Y.Checked = 0
-            Me.CheckBox_Z.Checked = 0
+            Me.Button_Read_ACC.Enabled = False
+            Me.Button_Apply_ACC.Enabled = False
+            Me.CheckBox_0.Enabled = False
+            Me.CheckBox_90.Enabled = False
+            Me.CheckBox_180.Enabled = False
+            Me.CheckBox_270.Enabled = False
+            Me.CheckBox_X.Enabled = False
+            Me.CheckBox_Y.Enabled = False
+            Me.CheckBox_Z.Enabled = False
+            Me.CheckBox_0.Checked = False
+            Me.CheckBox_90.Checked = False
+            Me.CheckBox_180.Checked = False
+            Me.CheckBox_270.Checked = False
+            Me.CheckBox_X.Checked = False
+            Me.CheckBox_Y.Checked = False
+            Me.CheckBox_Z.Checked = False
         End If
     End Sub
     Private Sub RadioButton_DownloadMemory_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_DownloadMemory.CheckedChanged
-        Me.Button_Apply.Enabled = 1
+        Me.Button_Apply.Enabled = True
         Me.Button_Apply.Text = "START"
-        Me.Button_ReadStop.Enabled = 0
+        Me.Button_ReadStop.Enabled = False
         Me.Button_ReadStop.Text = "STOP"
     End Sub
     Private Sub RadioButton_RealTime_CheckedChanged(sender As Object, e As EventArgs)
-        Me.Button_Apply.Enabled = 1
+        Me.Button_Apply.Enabled = True
         Me.Button_Apply.Text = "START"
-        Me.Button_ReadStop.Enabled = 1
+        Me.Button_ReadStop.Enabled = True
         Me.Button_ReadStop.Text = "STOP"
     End Sub
     Private Sub RadioButton_FormatMemory_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_FormatMemory.CheckedChanged
-        Me.Button_Apply.Enabled = 1
+        Me.Button_Apply.Enabled = True
         Me.Button_Apply.Text = "START"
-        Me.Button_ReadStop.Enabled = 0
+        Me.Button_ReadStop.Enabled = False
         Me.Button_ReadStop.Text = "STOP"
     End Sub
     Private Sub RadioButton_SaveFile_CheckedChanged(sender As Object, e As EventArgs)
-        Me.Button_Apply.Enabled = 1
+        Me.Button_Apply.Enabled = True
         Me.Button_Apply.Text = "START"
-        Me.Button_ReadStop.Enabled = 0
+        Me.Button_ReadStop.Enabled = False
         Me.Button_ReadStop.Text = "STOP"
     End Sub
     ''' <summary>
@@ -191,9 +191,9 @@ Partial Public Class GARVEVEL_APP
     ''' set here.
     ''' </summary>
     Private Sub RadioButton_OpenFile_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_OpenFile.CheckedChanged
-        Me.Button_Apply.Enabled = 1
+        Me.Button_Apply.Enabled = True
         Me.Button_Apply.Text = "OPEN"
-        Me.Button_ReadStop.Enabled = 0
+        Me.Button_ReadStop.Enabled = False
     End Sub
     'RESET ALL BUTTONS
     Private Sub Button_ResetAll_Click(sender As Object, e As EventArgs) Handles Button_ResetAll.Click
@@ -207,73 +207,73 @@ Partial Public Class GARVEVEL_APP
         Me.Controls.Clear()
         Me.InitializeComponent()
         Me.Label_Status1.Text = ""
-        Me.ProgressBar_Main.Visible = 0
+        Me.ProgressBar_Main.Visible = False
 
         'RESET CHART
         Me.Chart_ALT.ChartAreas("ALT").AxisX.IntervalAutoMode = -1
-        Me.Chart_ALT.ChartAreas("ALT").AxisX.MajorGrid.Enabled = 1
+        Me.Chart_ALT.ChartAreas("ALT").AxisX.MajorGrid.Enabled = True
         Me.Chart_ALT.ChartAreas("ALT").AxisY.IntervalAutoMode = -1
-        Me.Chart_ALT.ChartAreas("ALT").AxisY.MajorGrid.Enabled = 1
-        Me.Chart_ALT.ChartAreas("ALT").AxisY.LabelStyle.Enabled = 1
+        Me.Chart_ALT.ChartAreas("ALT").AxisY.MajorGrid.Enabled = True
+        Me.Chart_ALT.ChartAreas("ALT").AxisY.LabelStyle.Enabled = True
         Me.Chart_ALT.ChartAreas("ALT").AxisX.IntervalAutoMode = -1
-        Me.Chart_ALT.ChartAreas("ALT").CursorX.IsUserEnabled = 1
-        Me.Chart_ALT.ChartAreas("ALT").CursorX.IsUserSelectionEnabled = 1
-        Me.Chart_ALT.ChartAreas("ALT").AxisX.ScaleView.Zoomable = 1
+        Me.Chart_ALT.ChartAreas("ALT").CursorX.IsUserEnabled = True
+        Me.Chart_ALT.ChartAreas("ALT").CursorX.IsUserSelectionEnabled = True
+        Me.Chart_ALT.ChartAreas("ALT").AxisX.ScaleView.Zoomable = True
         Me.Chart_ALT.ChartAreas("ALT").AxisY.ScrollBar.ButtonStyle = ScrollBarButtonStyles.All
         Me.Chart_ALT.ChartAreas("ALT").AxisX.ScrollBar.ButtonStyle = ScrollBarButtonStyles.All
-        Me.Chart_ALT.ChartAreas("ALT").AxisY.IsStartedFromZero = 0
+        Me.Chart_ALT.ChartAreas("ALT").AxisY.IsStartedFromZero = False
 
         Me.Chart_PRE.ChartAreas("PRE").AxisX.IntervalAutoMode = -1
-        Me.Chart_PRE.ChartAreas("PRE").AxisX.MajorGrid.Enabled = 1
+        Me.Chart_PRE.ChartAreas("PRE").AxisX.MajorGrid.Enabled = True
         Me.Chart_PRE.ChartAreas("PRE").AxisY.IntervalAutoMode = -1
-        Me.Chart_PRE.ChartAreas("PRE").AxisY.MajorGrid.Enabled = 1
-        Me.Chart_PRE.ChartAreas("PRE").AxisY.LabelStyle.Enabled = 1
+        Me.Chart_PRE.ChartAreas("PRE").AxisY.MajorGrid.Enabled = True
+        Me.Chart_PRE.ChartAreas("PRE").AxisY.LabelStyle.Enabled = True
         Me.Chart_PRE.ChartAreas("PRE").AxisX.IntervalAutoMode = -1
-        Me.Chart_PRE.ChartAreas("PRE").CursorX.IsUserEnabled = 1
-        Me.Chart_PRE.ChartAreas("PRE").CursorX.IsUserSelectionEnabled = 1
-        Me.Chart_PRE.ChartAreas("PRE").AxisX.ScaleView.Zoomable = 1
+        Me.Chart_PRE.ChartAreas("PRE").CursorX.IsUserEnabled = True
+        Me.Chart_PRE.ChartAreas("PRE").CursorX.IsUserSelectionEnabled = True
+        Me.Chart_PRE.ChartAreas("PRE").AxisX.ScaleView.Zoomable = True
         Me.Chart_PRE.ChartAreas("PRE").AxisY.ScrollBar.ButtonStyle = ScrollBarButtonStyles.All
         Me.Chart_PRE.ChartAreas("PRE").AxisX.ScrollBar.ButtonStyle = ScrollBarButtonStyles.All
-        Me.Chart_PRE.ChartAreas("PRE").AxisY.IsStartedFromZero = 0
+        Me.Chart_PRE.ChartAreas("PRE").AxisY.IsStartedFromZero = False
 
         Me.Chart_VEL.ChartAreas("VEL").AxisX.IntervalAutoMode = -1
-        Me.Chart_VEL.ChartAreas("VEL").AxisX.MajorGrid.Enabled = 1
+        Me.Chart_VEL.ChartAreas("VEL").AxisX.MajorGrid.Enabled = True
         Me.Chart_VEL.ChartAreas("VEL").AxisY.IntervalAutoMode = -1
-        Me.Chart_VEL.ChartAreas("VEL").AxisY.MajorGrid.Enabled = 1
-        Me.Chart_VEL.ChartAreas("VEL").AxisY.LabelStyle.Enabled = 1
+        Me.Chart_VEL.ChartAreas("VEL").AxisY.MajorGrid.Enabled = True
+        Me.Chart_VEL.ChartAreas("VEL").AxisY.LabelStyle.Enabled = True
         Me.Chart_VEL.ChartAreas("VEL").AxisX.IntervalAutoMode = -1
-        Me.Chart_VEL.ChartAreas("VEL").CursorX.IsUserEnabled = 1
-        Me.Chart_VEL.ChartAreas("VEL").CursorX.IsUserSelectionEnabled = 1
-        Me.Chart_VEL.ChartAreas("VEL").AxisX.ScaleView.Zoomable = 1
+        Me.Chart_VEL.ChartAreas("VEL").CursorX.IsUserEnabled = True
+        Me.Chart_VEL.ChartAreas("VEL").CursorX.IsUserSelectionEnabled = True
+        Me.Chart_VEL.ChartAreas("VEL").AxisX.ScaleView.Zoomable = True
         Me.Chart_VEL.ChartAreas("VEL").AxisY.ScrollBar.ButtonStyle = ScrollBarButtonStyles.All
         Me.Chart_VEL.ChartAreas("VEL").AxisX.ScrollBar.ButtonStyle = ScrollBarButtonStyles.All
-        Me.Chart_VEL.ChartAreas("VEL").AxisY.IsStartedFromZero = 0
+        Me.Chart_VEL.ChartAreas("VEL").AxisY.IsStartedFromZero = False
 
         Me.Chart_ACC.ChartAreas("ACC").AxisX.IntervalAutoMode = -1
-        Me.Chart_ACC.ChartAreas("ACC").AxisX.MajorGrid.Enabled = 1
+        Me.Chart_ACC.ChartAreas("ACC").AxisX.MajorGrid.Enabled = True
         Me.Chart_ACC.ChartAreas("ACC").AxisY.IntervalAutoMode = -1
-        Me.Chart_ACC.ChartAreas("ACC").AxisY.MajorGrid.Enabled = 1
-        Me.Chart_ACC.ChartAreas("ACC").AxisY.LabelStyle.Enabled = 1
+        Me.Chart_ACC.ChartAreas("ACC").AxisY.MajorGrid.Enabled = True
+        Me.Chart_ACC.ChartAreas("ACC").AxisY.LabelStyle.Enabled = True
         Me.Chart_ACC.ChartAreas("ACC").AxisX.IntervalAutoMode = -1
-        Me.Chart_ACC.ChartAreas("ACC").CursorX.IsUserEnabled = 1
-        Me.Chart_ACC.ChartAreas("ACC").CursorX.IsUserSelectionEnabled = 1
-        Me.Chart_ACC.ChartAreas("ACC").AxisX.ScaleView.Zoomable = 1
+        Me.Chart_ACC.ChartAreas("ACC").CursorX.IsUserEnabled = True
+        Me.Chart_ACC.ChartAreas("ACC").CursorX.IsUserSelectionEnabled = True
+        Me.Chart_ACC.ChartAreas("ACC").AxisX.ScaleView.Zoomable = True
         Me.Chart_ACC.ChartAreas("ACC").AxisY.ScrollBar.ButtonStyle = ScrollBarButtonStyles.All
         Me.Chart_ACC.ChartAreas("ACC").AxisX.ScrollBar.ButtonStyle = ScrollBarButtonStyles.All
-        Me.Chart_ACC.ChartAreas("ACC").AxisY.IsStartedFromZero = 0
+        Me.Chart_ACC.ChartAreas("ACC").AxisY.IsStartedFromZero = False
 
         Me.Chart_TMP.ChartAreas("TMP").AxisX.IntervalAutoMode = -1
-        Me.Chart_TMP.ChartAreas("TMP").AxisX.MajorGrid.Enabled = 1
+        Me.Chart_TMP.ChartAreas("TMP").AxisX.MajorGrid.Enabled = True
         Me.Chart_TMP.ChartAreas("TMP").AxisY.IntervalAutoMode = -1
-        Me.Chart_TMP.ChartAreas("TMP").AxisY.MajorGrid.Enabled = 1
-        Me.Chart_TMP.ChartAreas("TMP").AxisY.LabelStyle.Enabled = 1
+        Me.Chart_TMP.ChartAreas("TMP").AxisY.MajorGrid.Enabled = True
+        Me.Chart_TMP.ChartAreas("TMP").AxisY.LabelStyle.Enabled = True
         Me.Chart_TMP.ChartAreas("TMP").AxisX.IntervalAutoMode = -1
-        Me.Chart_TMP.ChartAreas("TMP").CursorX.IsUserEnabled = 1
-        Me.Chart_TMP.ChartAreas("TMP").CursorX.IsUserSelectionEnabled = 1
-        Me.Chart_TMP.ChartAreas("TMP").AxisX.ScaleView.Zoomable = 1
+        Me.Chart_TMP.ChartAreas("TMP").CursorX.IsUserEnabled = True
+        Me.Chart_TMP.ChartAreas("TMP").CursorX.IsUserSelectionEnabled = True
+        Me.Chart_TMP.ChartAreas("TMP").AxisX.ScaleView.Zoomable = True
         Me.Chart_TMP.ChartAreas("TMP").AxisY.ScrollBar.ButtonStyle = ScrollBarButtonStyles.All
         Me.Chart_TMP.ChartAreas("TMP").AxisX.ScrollBar.ButtonStyle = ScrollBarButtonStyles.All
-        Me.Chart_TMP.ChartAreas("TMP").AxisY.IsStartedFromZero = 0
+        Me.Chart_TMP.ChartAreas("TMP").AxisY.IsStartedFromZero = False
 
         ' NaN limits return each axis to automatic scaling, which drops any fixed range left by an
         ' earlier file or zoom.
@@ -288,11 +288,11 @@ Partial Public Class GARVEVEL_APP
         Me.Chart_ACC.ChartAreas("ACC").AxisY.Maximum = System.Double.NaN
         Me.Chart_ACC.ChartAreas("ACC").AxisY.Minimum = System.Double.NaN
 
-        Me.Chart_ALT.ChartAreas("ALT").AxisY.IsStartedFromZero = 0
-        Me.Chart_PRE.ChartAreas("PRE").AxisY.IsStartedFromZero = 0
-        Me.Chart_VEL.ChartAreas("VEL").AxisY.IsStartedFromZero = 0
-        Me.Chart_ACC.ChartAreas("ACC").AxisY.IsStartedFromZero = 0
-        Me.Chart_TMP.ChartAreas("TMP").AxisY.IsStartedFromZero = 0
+        Me.Chart_ALT.ChartAreas("ALT").AxisY.IsStartedFromZero = False
+        Me.Chart_PRE.ChartAreas("PRE").AxisY.IsStartedFromZero = False
+        Me.Chart_VEL.ChartAreas("VEL").AxisY.IsStartedFromZero = False
+        Me.Chart_ACC.ChartAreas("ACC").AxisY.IsStartedFromZero = False
+        Me.Chart_TMP.ChartAreas("TMP").AxisY.IsStartedFromZero = False
 
         ' The limits were just cleared, so the scale is recalculated here rather than on the next
         ' data change.
