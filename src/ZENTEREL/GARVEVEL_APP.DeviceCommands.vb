@@ -65,8 +65,8 @@ Partial Public Class GARVEVEL_APP
         DataReceived = False
         Label_Status1.Text = "SET-UP TIME"
 
-        BufferOut(0) = Convert.ToByte(0)
-        BufferOut(1) = Convert.ToByte(150) '0x96 SETUP MODE
+        BufferOut(0) = 0
+        BufferOut(1) = 150 '0x96 SETUP MODE
         sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
         sleep(10)
@@ -77,7 +77,7 @@ Partial Public Class GARVEVEL_APP
             Return
         End If
         'set up time
-        BufferOut(0) = Convert.ToByte(0)
+        BufferOut(0) = 0
         ' Only the low byte is sent. For example, 300 becomes 44.
         BufferOut(1) = CByte(SetupTime And 255)
         sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
@@ -134,8 +134,8 @@ Partial Public Class GARVEVEL_APP
         Label_Status1.Text = "SEND READ COMMAND"
 
         sleep(10)
-        BufferOut(0) = Convert.ToByte(0)
-        BufferOut(1) = Convert.ToByte(149) '0x95 SWITCH TO MODE
+        BufferOut(0) = 0
+        BufferOut(1) = 149 '0x95 SWITCH TO MODE
         sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
         sleep(1)
@@ -145,8 +145,8 @@ Partial Public Class GARVEVEL_APP
 
         Label_Status1.Text = "SET-UP TIME"
         sleep(10)
-        BufferOut(0) = Convert.ToByte(0)
-        BufferOut(1) = Convert.ToByte(100) '0x64 SET-UP TIME PAR
+        BufferOut(0) = 0
+        BufferOut(1) = 100 '0x64 SET-UP TIME PAR
         sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
         sleep(1)
@@ -388,8 +388,8 @@ Partial Public Class GARVEVEL_APP
         DataReceived = False
         DataReceived = False
         'download config--------------------------------------------
-        BufferOut(0) = Convert.ToByte(0)
-        BufferOut(1) = Convert.ToByte(7) '0x07 INIT DOWNLOAD MODE
+        BufferOut(0) = 0
+        BufferOut(1) = 7 '0x07 INIT DOWNLOAD MODE
         sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
         sleep(1)
@@ -399,8 +399,8 @@ Partial Public Class GARVEVEL_APP
         ProgressBar_Main.Maximum = (2 * Integer.Parse(usbinbuffer)) + 67 '64 + 3
         Application.DoEvents()
         '------------------------------- 64 RECORDS
-        BufferOut(0) = Convert.ToByte(0)
-        BufferOut(1) = Convert.ToByte(254) '0xFE READ A RECORD
+        BufferOut(0) = 0
+        BufferOut(1) = 254 '0xFE READ A RECORD
         sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
         sleep(1)
@@ -416,11 +416,11 @@ Partial Public Class GARVEVEL_APP
         ' 37 reads come first. The second loop then runs Maximum + 1 more, unless the end marker
         ' arrives sooner.
         For j = 0 To 36
-            BufferOut(0) = Convert.ToByte(0)
+            BufferOut(0) = 0
             If memory_dl_active = 2 Then
-                BufferOut(1) = Convert.ToByte(254) '0xFE READ A RECORD
+                BufferOut(1) = 254 '0xFE READ A RECORD
             Else
-                BufferOut(1) = Convert.ToByte(255) '0xFF READ A STOP A RECORD DATA FOLLOWS
+                BufferOut(1) = 255 '0xFF READ A STOP A RECORD DATA FOLLOWS
             End If
             '----------------------------
             sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
@@ -445,11 +445,11 @@ Partial Public Class GARVEVEL_APP
             z = z + 1
         Next
         For j = 0 To ProgressBar_Main.Maximum
-            BufferOut(0) = Convert.ToByte(0)
+            BufferOut(0) = 0
             If memory_dl_active = 2 Then
-                BufferOut(1) = Convert.ToByte(254) '0xFE READ A RECORD
+                BufferOut(1) = 254 '0xFE READ A RECORD
             Else
-                BufferOut(1) = Convert.ToByte(255) '0xFF READ A STOP A RECORD DATA FOLLOWS
+                BufferOut(1) = 255 '0xFF READ A STOP A RECORD DATA FOLLOWS
             End If
             '----------------------------
             sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
@@ -472,8 +472,8 @@ Partial Public Class GARVEVEL_APP
         Next
         '----------------------
         If forced = 0 Then
-            BufferOut(0) = Convert.ToByte(0)
-            BufferOut(1) = Convert.ToByte(254) '0xFE READ A RECORD
+            BufferOut(0) = 0
+            BufferOut(1) = 254 '0xFE READ A RECORD
             sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
             HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
             WaitForDataShort()
@@ -548,8 +548,8 @@ Partial Public Class GARVEVEL_APP
         Timer1.Start()
 
         sleep(1)
-        BufferOut(0) = Convert.ToByte(0)
-        BufferOut(1) = Convert.ToByte(3) '0x03 FORMAT MEMORY - ERASE MEMORY
+        BufferOut(0) = 0
+        BufferOut(1) = 3 '0x03 FORMAT MEMORY - ERASE MEMORY
         DataReceived = False
         sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
@@ -645,13 +645,13 @@ Partial Public Class GARVEVEL_APP
             DataReceived = False
             sleep(2)
             Application.DoEvents()
-            BufferOut(0) = Convert.ToByte(0)
+            BufferOut(0) = 0
             BufferOut(1) = 149 '0x95 SWITCH TO MODE
             sw.WriteLine("S:" & BufferOut(1).ToString() & vbCrLf)
             HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
             sleep(1)
             WaitForData()
-            BufferOut(0) = Convert.ToByte(0)
+            BufferOut(0) = 0
             BufferOut(1) = 79 '0x4F GET ALL REALTIME DATA COMMAND
             sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
             HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
@@ -660,7 +660,7 @@ Partial Public Class GARVEVEL_APP
             'INIT START
             basicaltitudebit = 0
             basicaltitude = 0
-            BufferOut(0) = Convert.ToByte(0)
+            BufferOut(0) = 0
             BufferOut(1) = 60
             sw.WriteLine("S:" & BufferOut(1).ToString() & vbCrLf)
             HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
@@ -673,8 +673,8 @@ Partial Public Class GARVEVEL_APP
             ' Timer3 is stopped first so its ticks do not run while the stop command waits for its
             ' reply.
             Timer3.Stop()
-            BufferOut(0) = Convert.ToByte(0)
-            BufferOut(1) = Convert.ToByte(99) '0x63 STOP ALL REALTIME DATA COMMAND
+            BufferOut(0) = 0
+            BufferOut(1) = 99 '0x63 STOP ALL REALTIME DATA COMMAND
             sw.WriteLine("S:" & BufferOut(1).ToString & vbCrLf)
             HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
             sleep(1)
@@ -709,26 +709,26 @@ Partial Public Class GARVEVEL_APP
         Label_Status1.Text = "SEND READ COMMAND"
         '============== SWITCH COMMAND
         sleep(1)
-        BufferOut(0) = Convert.ToByte(0)
-        BufferOut(1) = Convert.ToByte(149) '0x95 SEND SWITCH COMMAND
+        BufferOut(0) = 0
+        BufferOut(1) = 149 '0x95 SEND SWITCH COMMAND
         sw.WriteLine("S:" & BufferOut(1).ToString() & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
         sleep(1)
         WaitForData()
         '================ 0
         ProgressBarIncrease()
-        BufferOut(0) = Convert.ToByte(0)
+        BufferOut(0) = 0
         ' Each axis's commands step by 2 per angle: X uses 125–131, Y uses 133–139, Z uses
         ' 141–147.
         If CheckBox_X.Checked = True Then
             Label_Status1.Text = "X-axis 0"
-            BufferOut(1) = Convert.ToByte(125) '0x7D GET X-AXIS ACCELEROMETER 0
+            BufferOut(1) = 125 '0x7D GET X-AXIS ACCELEROMETER 0
         ElseIf CheckBox_Y.Checked = True Then
             Label_Status1.Text = "Y-axis 0"
-            BufferOut(1) = Convert.ToByte(133) '0x85 GET Y-AXIS ACCELEROMETER 0
+            BufferOut(1) = 133 '0x85 GET Y-AXIS ACCELEROMETER 0
         Else
             Label_Status1.Text = "Z-axis 0"
-            BufferOut(1) = Convert.ToByte(141) '0x8D GET Z-AXIS ACCELEROMETER 0
+            BufferOut(1) = 141 '0x8D GET Z-AXIS ACCELEROMETER 0
         End If
         sw.WriteLine("S:" & BufferOut(1).ToString() & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
@@ -738,16 +738,16 @@ Partial Public Class GARVEVEL_APP
         TextBox_0.Text = usbinbuffer
         '================ 90
         ProgressBarIncrease()
-        BufferOut(0) = Convert.ToByte(0)
+        BufferOut(0) = 0
         If CheckBox_X.Checked = True Then
             Label_Status1.Text = "X-axis 90"
-            BufferOut(1) = Convert.ToByte(127) '0x7F GET X-AXIS ACCELEROMETER 90
+            BufferOut(1) = 127 '0x7F GET X-AXIS ACCELEROMETER 90
         ElseIf CheckBox_Y.Checked = True Then
             Label_Status1.Text = "Y-axis 90"
-            BufferOut(1) = Convert.ToByte(135) '0x87 GET Y-AXIS ACCELEROMETER 90
+            BufferOut(1) = 135 '0x87 GET Y-AXIS ACCELEROMETER 90
         Else
             Label_Status1.Text = "Z-axis 90"
-            BufferOut(1) = Convert.ToByte(143) '0x8F GET Z-AXIS ACCELEROMETER 90
+            BufferOut(1) = 143 '0x8F GET Z-AXIS ACCELEROMETER 90
         End If
         sw.WriteLine("S:" & BufferOut(1).ToString() & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
@@ -756,16 +756,16 @@ Partial Public Class GARVEVEL_APP
         TextBox_90.Text = usbinbuffer
         '================ 180
         ProgressBarIncrease()
-        BufferOut(0) = Convert.ToByte(0)
+        BufferOut(0) = 0
         If CheckBox_X.Checked = True Then
             Label_Status1.Text = "X-axis 180"
-            BufferOut(1) = Convert.ToByte(129) '0x81 GET X-AXIS ACCELEROMETER 180
+            BufferOut(1) = 129 '0x81 GET X-AXIS ACCELEROMETER 180
         ElseIf CheckBox_Y.Checked = True Then
             Label_Status1.Text = "Y-axis 180"
-            BufferOut(1) = Convert.ToByte(137) '0x89 GET Y-AXIS ACCELEROMETER 180
+            BufferOut(1) = 137 '0x89 GET Y-AXIS ACCELEROMETER 180
         Else
             Label_Status1.Text = "Z-axis 180"
-            BufferOut(1) = Convert.ToByte(145) '0x91 GET Z-AXIS ACCELEROMETER 180
+            BufferOut(1) = 145 '0x91 GET Z-AXIS ACCELEROMETER 180
         End If
         sw.WriteLine("S:" & BufferOut(1).ToString() & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
@@ -774,16 +774,16 @@ Partial Public Class GARVEVEL_APP
         TextBox_180.Text = usbinbuffer
         '================ 270
         ProgressBarIncrease()
-        BufferOut(0) = Convert.ToByte(0)
+        BufferOut(0) = 0
         If CheckBox_X.Checked = True Then
             Label_Status1.Text = "X-axis 270"
-            BufferOut(1) = Convert.ToByte(131) '0x83 GET X-AXIS ACCELEROMETER 270
+            BufferOut(1) = 131 '0x83 GET X-AXIS ACCELEROMETER 270
         ElseIf CheckBox_Y.Checked = True Then
             Label_Status1.Text = "Y-axis 270"
-            BufferOut(1) = Convert.ToByte(139) '0x8B GET Y-AXIS ACCELEROMETER 270
+            BufferOut(1) = 139 '0x8B GET Y-AXIS ACCELEROMETER 270
         Else
             Label_Status1.Text = "Z-axis 270"
-            BufferOut(1) = Convert.ToByte(147) '0x93 GET Z-AXIS ACCELEROMETER 270
+            BufferOut(1) = 147 '0x93 GET Z-AXIS ACCELEROMETER 270
         End If
         sw.WriteLine("S:" & BufferOut(1).ToString() & vbCrLf)
         HIDDLLInterface.hidWriteEx(VendorID1, ProductID1, BufferOut(0))
