@@ -179,10 +179,9 @@ Partial Public Class GARVEVEL_APP
     ''' </summary>
     Public Sub OpenFile()
         If TextBox_Data.Text <> "" Then
-            ' Style 48 has only an OK button, so the load is always abandoned while the text box
-            ' holds data.
-            Dim result = MsgBox("TEXT BOX IS NOT EMPTY" & vbCrLf & "FIRST RESET THE APPLICATION" & vbCrLf & "BY CLICKING <RESET ALL>", 48, "ATTENTION")
-            If result = DialogResult.OK Then
+            ' vbExclamation has only an OK button, so the load is always abandoned while the text
+            ' box holds data.
+            If MsgBox("TEXT BOX IS NOT EMPTY" & vbCrLf & "FIRST RESET THE APPLICATION" & vbCrLf & "BY CLICKING <RESET ALL>", vbExclamation, "ATTENTION") = vbOK Then
                 Exit Sub
             End If
         End If
@@ -499,8 +498,7 @@ Partial Public Class GARVEVEL_APP
             Exit Sub
         End If
         path = System.IO.Path.GetDirectoryName(saveFileDialog1.FileName)
-        Dim result = MsgBox("FILE SAVED", 48, "MESSAGE")
-        If result = DialogResult.OK Then
+        If MsgBox("FILE SAVED", vbExclamation, "MESSAGE") = vbOK Then
             Process.Start("explorer.exe", path)
             Label_Status1.Text = ""
             ProgressBar_Main.Visible = False
