@@ -439,7 +439,7 @@ Partial Public Class GARVEVEL_APP
             ' The label and bar update only every 10 reads, to keep the UI work small.
             If (z Mod 10 = 0) Then
                 Label_Status1.Text = "DOWNLOAD " & z.ToString & "/" & ProgressBar_Main.Maximum.ToString
-                ProgressBarIncrease1()
+                ProgressBarIncrease10()
             End If
             z = z + 1
         Next
@@ -465,7 +465,7 @@ Partial Public Class GARVEVEL_APP
             memorydump = memorydump & usbinbuffer & vbCrLf
             If (z Mod 10 = 0) Then
                 Label_Status1.Text = "DOWNLOAD " & z.ToString & "/" & ProgressBar_Main.Maximum.ToString
-                ProgressBarIncrease1()
+                ProgressBarIncrease10()
             End If
             z = z + 1
         Next
@@ -593,7 +593,7 @@ Partial Public Class GARVEVEL_APP
         End If
     End Sub
 
-    Public Sub ProgressBarIncrease1()
+    Public Sub ProgressBarIncrease10()
         ' Skips the step when fewer than 10 steps remain, so Value never passes Maximum.
         If ProgressBar_Main.Value < ProgressBar_Main.Maximum - 10 Then
             ProgressBar_Main.Value = ProgressBar_Main.Value + 10

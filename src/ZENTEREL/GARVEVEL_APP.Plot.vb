@@ -46,12 +46,12 @@ Partial Public Class GARVEVEL_APP
 
 
             Catch ex As Exception
-                Dim MsgErr_SMOO As New ToolTip
-                MsgErr_SMOO.IsBalloon = True
-                MsgErr_SMOO.UseFading = True
-                MsgErr_SMOO.ToolTipIcon = ToolTipIcon.Error
-                MsgErr_SMOO.ToolTipTitle = "ONLY USE INTEGERS"
-                MsgErr_SMOO.Show("Style is not an Integer value", TextBox_Ymin, New Point(0, -80), 2500)
+                Dim tp As New ToolTip
+                tp.IsBalloon = True
+                tp.UseFading = True
+                tp.ToolTipIcon = ToolTipIcon.Error
+                tp.ToolTipTitle = "ONLY USE INTEGERS"
+                tp.Show("Style is not an Integer value", TextBox_Ymin, New Point(0, -80), 2500)
                 TextBox_Ymin.Text = ""
                 Ymin = 0
                 Exit Sub
@@ -66,12 +66,12 @@ Partial Public Class GARVEVEL_APP
 
 
             Catch ex As Exception
-                Dim MsgErr_SMOO As New ToolTip
-                MsgErr_SMOO.IsBalloon = True
-                MsgErr_SMOO.UseFading = True
-                MsgErr_SMOO.ToolTipIcon = ToolTipIcon.Error
-                MsgErr_SMOO.ToolTipTitle = "ONLY USE INTEGERS"
-                MsgErr_SMOO.Show("Style is not an Integer value", TextBox_Ymax, New Point(0, -80), 2500)
+                Dim tp As New ToolTip
+                tp.IsBalloon = True
+                tp.UseFading = True
+                tp.ToolTipIcon = ToolTipIcon.Error
+                tp.ToolTipTitle = "ONLY USE INTEGERS"
+                tp.Show("Style is not an Integer value", TextBox_Ymax, New Point(0, -80), 2500)
                 TextBox_Ymax.Text = ""
                 Ymax = 0
                 Exit Sub
@@ -82,19 +82,19 @@ Partial Public Class GARVEVEL_APP
         ' Ymin 10 with Ymax blank is rejected (0 ≤ 10).
         If Ymin <> 0 Or Ymax <> 0 Then
             If Ymax <= Ymin Then
-                Dim MsgErr_SMOO As New ToolTip
-                MsgErr_SMOO.IsBalloon = True
-                MsgErr_SMOO.UseFading = True
-                MsgErr_SMOO.ToolTipIcon = ToolTipIcon.Error
-                MsgErr_SMOO.ToolTipTitle = "WRONG VALUE"
-                MsgErr_SMOO.Show("Ymin should be less than Ymax", TextBox_Ymin, New Point(0, -80), 2500)
+                Dim tp As New ToolTip
+                tp.IsBalloon = True
+                tp.UseFading = True
+                tp.ToolTipIcon = ToolTipIcon.Error
+                tp.ToolTipTitle = "WRONG VALUE"
+                tp.Show("Ymin should be less than Ymax", TextBox_Ymin, New Point(0, -80), 2500)
                 TextBox_Ymin.Text = ""
-                Dim MsgErr_SMOOi As New ToolTip
-                MsgErr_SMOOi.IsBalloon = True
-                MsgErr_SMOOi.UseFading = True
-                MsgErr_SMOOi.ToolTipIcon = ToolTipIcon.Error
-                MsgErr_SMOOi.ToolTipTitle = "WRONG VALUE"
-                MsgErr_SMOOi.Show("Ymax should be more than Ymin", TextBox_Ymax, New Point(0, -80), 2500)
+                Dim tpMax As New ToolTip
+                tpMax.IsBalloon = True
+                tpMax.UseFading = True
+                tpMax.ToolTipIcon = ToolTipIcon.Error
+                tpMax.ToolTipTitle = "WRONG VALUE"
+                tpMax.Show("Ymax should be more than Ymin", TextBox_Ymax, New Point(0, -80), 2500)
                 TextBox_Ymax.Text = ""
                 Ymax = 0
                 Ymin = 0
@@ -539,24 +539,24 @@ Partial Public Class GARVEVEL_APP
                     Xmin = i
                 Else
 
-                    Dim MsgErr_SMOO As New ToolTip
-                    MsgErr_SMOO.IsBalloon = True
-                    MsgErr_SMOO.UseFading = True
-                    MsgErr_SMOO.ToolTipIcon = ToolTipIcon.Error
-                    MsgErr_SMOO.ToolTipTitle = "ONLY USE POSITIVE INTEGERS"
-                    MsgErr_SMOO.Show("Style is not an Integer value", TextBox_Xmin, New Point(0, -80), 2500)
+                    Dim tp As New ToolTip
+                    tp.IsBalloon = True
+                    tp.UseFading = True
+                    tp.ToolTipIcon = ToolTipIcon.Error
+                    tp.ToolTipTitle = "ONLY USE POSITIVE INTEGERS"
+                    tp.Show("Style is not an Integer value", TextBox_Xmin, New Point(0, -80), 2500)
                     TextBox_Xmin.Text = ""
                     Xmin = 0
                     ClearStatus()
                     Exit Sub
                 End If
             Catch ex As Exception
-                Dim MsgErr_SMOO As New ToolTip
-                MsgErr_SMOO.IsBalloon = True
-                MsgErr_SMOO.UseFading = True
-                MsgErr_SMOO.ToolTipIcon = ToolTipIcon.Error
-                MsgErr_SMOO.ToolTipTitle = "ONLY USE POSITIVE INTEGERS"
-                MsgErr_SMOO.Show("Style is not an Integer value", TextBox_Xmin, New Point(0, -80), 2500)
+                Dim tp As New ToolTip
+                tp.IsBalloon = True
+                tp.UseFading = True
+                tp.ToolTipIcon = ToolTipIcon.Error
+                tp.ToolTipTitle = "ONLY USE POSITIVE INTEGERS"
+                tp.Show("Style is not an Integer value", TextBox_Xmin, New Point(0, -80), 2500)
                 TextBox_Xmin.Text = ""
                 Xmin = 0
                 ClearStatus()
@@ -570,24 +570,24 @@ Partial Public Class GARVEVEL_APP
                     Xmax = i
                 Else
 
-                    Dim MsgErr_SMOO As New ToolTip
-                    MsgErr_SMOO.IsBalloon = True
-                    MsgErr_SMOO.UseFading = True
-                    MsgErr_SMOO.ToolTipIcon = ToolTipIcon.Error
-                    MsgErr_SMOO.ToolTipTitle = "ONLY USE POSITIVE INTEGERS"
-                    MsgErr_SMOO.Show("Style is not an Integer value", TextBox_Xmax, New Point(0, -80), 2500)
+                    Dim tp As New ToolTip
+                    tp.IsBalloon = True
+                    tp.UseFading = True
+                    tp.ToolTipIcon = ToolTipIcon.Error
+                    tp.ToolTipTitle = "ONLY USE POSITIVE INTEGERS"
+                    tp.Show("Style is not an Integer value", TextBox_Xmax, New Point(0, -80), 2500)
                     TextBox_Xmax.Text = ""
                     Xmax = 0
                     ClearStatus()
                     Exit Sub
                 End If
             Catch ex As Exception
-                Dim MsgErr_SMOO As New ToolTip
-                MsgErr_SMOO.IsBalloon = True
-                MsgErr_SMOO.UseFading = True
-                MsgErr_SMOO.ToolTipIcon = ToolTipIcon.Error
-                MsgErr_SMOO.ToolTipTitle = "ONLY USE POSITIVE INTEGERS"
-                MsgErr_SMOO.Show("Style is not an Integer value", TextBox_Xmax, New Point(0, -80), 2500)
+                Dim tp As New ToolTip
+                tp.IsBalloon = True
+                tp.UseFading = True
+                tp.ToolTipIcon = ToolTipIcon.Error
+                tp.ToolTipTitle = "ONLY USE POSITIVE INTEGERS"
+                tp.Show("Style is not an Integer value", TextBox_Xmax, New Point(0, -80), 2500)
                 TextBox_Xmax.Text = ""
                 Xmax = 0
                 ClearStatus()
@@ -601,20 +601,20 @@ Partial Public Class GARVEVEL_APP
 
             If Xmax <= Xmin Then
 
-                Dim MsgErr_SMOO As New ToolTip
-                MsgErr_SMOO.IsBalloon = True
-                MsgErr_SMOO.UseFading = True
-                MsgErr_SMOO.ToolTipIcon = ToolTipIcon.Error
-                MsgErr_SMOO.ToolTipTitle = "WRONG VALUE"
-                MsgErr_SMOO.Show("Xmin should be less than Xmax", TextBox_Xmin, New Point(0, -80), 2500)
+                Dim tp As New ToolTip
+                tp.IsBalloon = True
+                tp.UseFading = True
+                tp.ToolTipIcon = ToolTipIcon.Error
+                tp.ToolTipTitle = "WRONG VALUE"
+                tp.Show("Xmin should be less than Xmax", TextBox_Xmin, New Point(0, -80), 2500)
                 TextBox_Xmin.Text = ""
 
-                Dim MsgErr_SMOOi As New ToolTip
-                MsgErr_SMOOi.IsBalloon = True
-                MsgErr_SMOOi.UseFading = True
-                MsgErr_SMOOi.ToolTipIcon = ToolTipIcon.Error
-                MsgErr_SMOOi.ToolTipTitle = "WRONG VALUE"
-                MsgErr_SMOOi.Show("Xmax should be more than Xmin", TextBox_Xmax, New Point(0, -80), 2500)
+                Dim tpMax As New ToolTip
+                tpMax.IsBalloon = True
+                tpMax.UseFading = True
+                tpMax.ToolTipIcon = ToolTipIcon.Error
+                tpMax.ToolTipTitle = "WRONG VALUE"
+                tpMax.Show("Xmax should be more than Xmin", TextBox_Xmax, New Point(0, -80), 2500)
                 TextBox_Xmax.Text = ""
                 Xmax = 0
                 Xmin = 0
@@ -628,20 +628,20 @@ Partial Public Class GARVEVEL_APP
         ' allow indices up to 498.
         If Xmin >= dt_flight.Rows.Count - 1 Or Xmax >= dt_flight.Rows.Count - 1 Then
 
-            Dim MsgErr_SMOO As New ToolTip
-            MsgErr_SMOO.IsBalloon = True
-            MsgErr_SMOO.UseFading = True
-            MsgErr_SMOO.ToolTipIcon = ToolTipIcon.Error
-            MsgErr_SMOO.ToolTipTitle = "WRONG VALUE"
-            MsgErr_SMOO.Show("Xmin should be less than the maximum point index", TextBox_Xmin, New Point(0, -80), 2500)
+            Dim tp As New ToolTip
+            tp.IsBalloon = True
+            tp.UseFading = True
+            tp.ToolTipIcon = ToolTipIcon.Error
+            tp.ToolTipTitle = "WRONG VALUE"
+            tp.Show("Xmin should be less than the maximum point index", TextBox_Xmin, New Point(0, -80), 2500)
 
             TextBox_Xmin.Text = ""
-            Dim MsgErr_SMOOi As New ToolTip
-            MsgErr_SMOOi.IsBalloon = True
-            MsgErr_SMOOi.UseFading = True
-            MsgErr_SMOOi.ToolTipIcon = ToolTipIcon.Error
-            MsgErr_SMOOi.ToolTipTitle = "WRONG VALUE"
-            MsgErr_SMOOi.Show("Xmax hould be less than the maximum point index", TextBox_Xmax, New Point(0, -80), 2500)
+            Dim tpMax As New ToolTip
+            tpMax.IsBalloon = True
+            tpMax.UseFading = True
+            tpMax.ToolTipIcon = ToolTipIcon.Error
+            tpMax.ToolTipTitle = "WRONG VALUE"
+            tpMax.Show("Xmax hould be less than the maximum point index", TextBox_Xmax, New Point(0, -80), 2500)
             TextBox_Xmax.Text = ""
             Xmax = 0
             Xmin = 0
