@@ -21,10 +21,10 @@ Partial Public Class GARVEVEL_APP
     End Sub
 
     ''' <summary>
-    ''' Dim x(64) gives 65 elements with indexes 0 to 64. Element 0 of BufferIn is not copied by
-    ''' PassBuffer; processing starts at BufferIn(1).
+    ''' The sizes are upper bounds, so each array has 65 elements with indexes 0 to 64. Element 0
+    ''' of BufferIn is not copied by PassBuffer; processing starts at BufferIn(1).
     ''' </summary>
-    Dim TempBuffer(64) As Byte, BufferIn(64) As Byte, BufferOut(64) As Byte 'BufferIn - from device,  BufferOut - send to device, TempBuffer to pass from BufferIn to processing thread
+    Dim TempBuffer(BufferInSize) As Byte, BufferIn(BufferInSize) As Byte, BufferOut(BufferOutSize) As Byte 'BufferIn - from device,  BufferOut - send to device, TempBuffer to pass from BufferIn to processing thread
     Public ToolTipText(52) As String 'for parameters labels in GroupBox_PARAMS
     Public CharID(4) As String
     Dim saveFileDialog1 As New SaveFileDialog()
