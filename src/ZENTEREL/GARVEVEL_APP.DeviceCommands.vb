@@ -385,7 +385,6 @@ Partial Public Class GARVEVEL_APP
         memorydump = memorydump & "'*******************************************************************************" & vbCrLf
         memorydump = memorydump & "'*******************************************************************************" & vbCrLf
         DataReceived = False
-        DataReceived = False
         'download config--------------------------------------------
         BufferOut(0) = 0
         BufferOut(1) = 7 '0x07 INIT DOWNLOAD MODE

@@ -380,7 +380,7 @@ Partial Public Class GARVEVEL_APP
             Else
                 sleep(1)
                 ' This loop ends only when CheckBox_0 is unchecked while it runs, either by the
-                ' user or by another angle box clearing it (see 316). Nothing inside the loop
+                ' user or by another angle box clearing it. Nothing inside the loop
                 ' changes that state itself.
                 While CheckBox_0.CheckState = CheckState.Checked
                     ' Byte 0 is always 0 and the command is always in byte 1. Every write in these

@@ -41,8 +41,7 @@ Partial Public Class GARVEVEL_APP
             Try
                 ' NumberStyles.Any accepts signs, group separators and currency symbols. Anything
                 ' Integer.Parse still rejects shows a balloon, clears the box and aborts the plot.
-                i = Integer.Parse(TextBox_Ymin.Text, Globalization.NumberStyles.Any)
-                Ymin = i
+                Ymin = Integer.Parse(TextBox_Ymin.Text, Globalization.NumberStyles.Any)
 
 
             Catch ex As Exception
@@ -61,8 +60,7 @@ Partial Public Class GARVEVEL_APP
         If TextBox_Ymax.Text <> "" Then
 
             Try
-                i = Integer.Parse(TextBox_Ymax.Text, Globalization.NumberStyles.Any)
-                Ymax = i
+                Ymax = Integer.Parse(TextBox_Ymax.Text, Globalization.NumberStyles.Any)
 
 
             Catch ex As Exception
@@ -199,9 +197,9 @@ Partial Public Class GARVEVEL_APP
         ProgressBar_Main.Value = 0
         ProgressBar_Main.Visible = True
         Label_Status1.Text = "PROCESSING DATA"
-        ' An empty table jumps straight to label 1, which skips the chart markers. The result
+        ' An empty table jumps straight to ShowFigures, which skips the chart markers. The result
         ' labels are still written from whatever the arrays hold.
-        If dt_flight.Rows.Count = 0 Then GoTo 1 'SKIP CALCULATIONS IF NO DATA
+        If dt_flight.Rows.Count = 0 Then GoTo ShowFigures 'SKIP CALCULATIONS IF NO DATA
 
         'REMOVE INITIAL OFFSET - COMMENT THIS CODE FOR THE CUSTOM OFFSET FLIGHTS
         For i = 0 To dt_flight.Rows.Count - 1
@@ -746,7 +744,7 @@ Partial Public Class GARVEVEL_APP
 
         gavg(0) = gavg(0) / gavg(1)
 
-        ' j counts the points added and always equals i − Xmin. The marker code after label 1
+        ' j counts the points added and always equals i − Xmin. The marker code after ShowFigures
         ' relies on this to find a row's point.
         j = 0
 
@@ -796,7 +794,7 @@ Partial Public Class GARVEVEL_APP
             j = j + 1
             ProgressBarIncrease()
         Next
-1:
+ShowFigures:
         If dt_flight.Rows.Count <> 0 Then
             ' An index of zero means "not found", so a feature at row 0 gets no marker. Rows map
             ' to points by subtracting Xmin.
