@@ -620,7 +620,7 @@ Public Class GARVEVEL_APP
             If sr IsNot Nothing Then sr.Close()
             ' The block table may hold an earlier file or part of this one.
             Button_Flash.Enabled = False
-            MsgBox("CAN NOT OPEN THE FILE." + Chr(13) + Chr(10) + ex.Message, vbOKOnly, "ERROR")
+            MsgBox("CAN NOT OPEN THE FILE." + vbCrLf + ex.Message, vbOKOnly, "ERROR")
 
         End Try
     End Sub
